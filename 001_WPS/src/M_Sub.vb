@@ -1,4 +1,4 @@
-Imports System.Drawing.Imaging
+﻿Imports System.Drawing.Imaging
 Imports System.IO
 Imports System.Management
 Imports System.Net
@@ -228,7 +228,7 @@ Module M_Sub
         Return Double.TryParse(value, style, ci, result)
     End Function
     Public Function RepeatString(ByVal sourceString As String, ByVal repeatCount As Integer) As String
-        Dim resultBuilder As Text.StringBuilder = New Text.StringBuilder(sourceString.Length * repeatCount)
+        Dim resultBuilder As StringBuilder = New StringBuilder(sourceString.Length * repeatCount)
         For i As Integer = 1 To repeatCount
             resultBuilder.Append(sourceString)
         Next
@@ -445,10 +445,13 @@ Module M_Sub
         Dim VolName As String = New String(CType(vbNullChar, Char), 255)
         Dim sysname As String = New String(CType(vbNullChar, Char), 255)
         Dim msg As String
-        GetVolumeInformation("C:\",
+        Try   '没有 kernel32 时序列号为 0
+            GetVolumeInformation("C:\",
                                    VolName, 256, serial,
                                    Nothing, Nothing,
                                    sysname, 256)
+        Catch ex As DllNotFoundException
+        End Try
         msg = Left(CStr(serial), 12)
         msg = msg.Replace("!", "").Replace("\", "").Replace("/", "")
         Return msg
@@ -491,7 +494,7 @@ Module M_Sub
     End Sub
 
 
-    Public Function Encrypt(ByVal stringToEncrypt As String, IsLevel1 As Short, Optional keyStr As String = "") As String
+    Public Function Encrypt(ByVal stringToEncrypt As String, Optional IsLevel1 As Short = 0, Optional keyStr As String = "") As String
         Try
             If Len(keyStr) = 0 Then
                 keyStr = EncryptionKey
@@ -663,7 +666,7 @@ Module M_Sub
     ''' </summary>
     ''' <param name="S"></param>
     ''' <remarks></remarks>
-    Public Sub GetNewConstLen4JB(ByVal S As String)
+    Public Function GetNewConstLen4JB(ByVal S As String) As Long
         Dim conLen As Int16 = 3
         For n As Int16 = 1 To 30
             If Mid(nChars, 2 * (n - 1) + 1, 2) = S Then
@@ -672,7 +675,8 @@ Module M_Sub
             End If
         Next
         ConstfsLen_Fri = conLen * 1024 * 50
-    End Sub
+        Return ConstfsLen_Fri
+    End Function
     ''' <summary>
     ''' 随机确定每次读入的字节数，大文件用16--30份，小文件用1--15份
     ''' </summary>

@@ -8,9 +8,9 @@ Public Class FrmWelcome
             Dim currentProcessHandle As Integer = Me.Handle
             Dim operation As String = "open"
 
-            Dim returnValue As Long = MSub.ShellExecute(currentProcessHandle,
+            Dim returnValue As Long = M_Sub.ShellExecute(currentProcessHandle,
                                                         operation,
-                                                        MSub.HelpClickFileWeb_Fri,
+                                                        M_Sub.HelpClickFileWeb_Fri,
                                                         0,
                                                         0,
                                                         1)
@@ -35,7 +35,7 @@ Public Class FrmWelcome
 
         lblPic.Text = "(此窗口 " & (5 - CS_This).ToString & " 秒后自动关闭)"
 
-        If Strings.Left(MSub.HowShowExeBT2_Fri, 2) <> "d:" Then
+        If Strings.Left(M_Sub.HowShowExeBT2_Fri, 2) <> "d:" Then
             lblBiaoti.Visible = True
         End If
 
@@ -146,7 +146,7 @@ Public Class FrmWelcome
 
             '设置主标题（如果使用图片作背景的话）
             If FormStyle_This = "01" Then
-                If Strings.Left(MSub.HowShowExeBT2_Fri, 2) = "d:" Then
+                If Strings.Left(M_Sub.HowShowExeBT2_Fri, 2) = "d:" Then
                     ComboUser.Location = New Point(0.24 * Me.Width, 0.25 * Me.Height)
                     TxtOpenPass.Location = New Point(0.24 * Me.Width, 0.42 * Me.Height)
                     lblBiaoti.Visible = False
@@ -190,7 +190,7 @@ Public Class FrmWelcome
 
                 mFont1 = New Font("黑体", 11)
                 '绘制?
-                If Len(MSub.HelpClickFileWeb_Fri) > 0 Then
+                If Len(M_Sub.HelpClickFileWeb_Fri) > 0 Then
                     mStr = "?"
                     Dim mpath1 As New System.Drawing.Drawing2D.GraphicsPath()
                     mpath1.AddRectangle(New Rectangle(RectLocationHelp, RectSizeABC))
@@ -242,7 +242,7 @@ Public Class FrmWelcome
 
     Private Sub FrmWelcome_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        If MSub.IsFatZALRINEX_Fri Then
+        If M_Sub.IsFatZALRINEX_Fri Then
             If MSub.DicFatZalrinexFiles_Fri.ContainsKey("3") Then
                 Dim PrgWinFstIcoName As String = ""
                 If MSub.ReleaseFilesFromFatZALRINEX_Fri.ContainsKey(MSub.DicFatZalrinexFiles_Fri("3")) Then
@@ -283,7 +283,7 @@ Public Class FrmWelcome
 
             If MSub.DicFatZalrinexFiles_Fri.ContainsKey("4") Then
                 If MSub.ReleaseFilesFromFatZALRINEX_Fri.ContainsKey(MSub.DicFatZalrinexFiles_Fri("4")) Then
-                    MSub.HelpClickFileWeb_Fri = MSub.ReleaseFilesFromFatZALRINEX_Fri(MSub.DicFatZalrinexFiles_Fri("4"))
+                    M_Sub.HelpClickFileWeb_Fri = MSub.ReleaseFilesFromFatZALRINEX_Fri(MSub.DicFatZalrinexFiles_Fri("4"))
                 End If
             End If
 
@@ -322,7 +322,7 @@ Public Class FrmWelcome
         cB = MSub.PicQdColorValue_Fri.Split(",")(2)
         Dim bgColor As Color = Color.FromArgb(cR, cG, cB)
         TxtOpenPass.Visible = False
-        If MSub.DicLoginPsdPair_Fri.Count = 0 Then
+        If M_Sub.DicLoginPsdPair_Fri.Count = 0 Then
             If Not TxtOpenPass.Tag Is Nothing Then
                 If TxtOpenPass.Tag.ToString.Length > 0 Then
                     TxtOpenPass.Visible = True
@@ -332,7 +332,7 @@ Public Class FrmWelcome
             CmdOK.Text = ">>"
             TxtOpenPass.Visible = True
             If ComboUser.Items.Count = 0 Then
-                For Each item As String In MSub.DicLoginPsdPair_Fri.Keys
+                For Each item As String In M_Sub.DicLoginPsdPair_Fri.Keys
                     ComboUser.Items.Add(item)
                 Next
                 ComboUser.SelectedIndex = 0
@@ -361,7 +361,7 @@ Public Class FrmWelcome
         End If
 
         If MSub.StartPicSize_Fri = "1" Then
-            If MSub.DicLoginPsdPair_Fri.Count > 0 Then
+            If M_Sub.DicLoginPsdPair_Fri.Count > 0 Then
                 lblBiaoti.Location = New Point((PicT.Width - lblBiaoti.Width) / 2, 25)
             Else
                 lblBiaoti.Location = New Point((PicT.Width - lblBiaoti.Width) / 2, 32)
@@ -404,12 +404,12 @@ Public Class FrmWelcome
 
 
         If MSub.StartPic_Fri Is Nothing Then
-            If MSub.DicLoginPsdPair_Fri.Count > 0 Then
+            If M_Sub.DicLoginPsdPair_Fri.Count > 0 Then
                 FormStyle_This = "01"
                 Me.Text = MSub.ExcelBiaoTi_Fri
                 Me.FormBorderStyle = FormBorderStyle.FixedDialog
-                MSub.HelpClickFileWeb_Fri = MSub.DicFatZalrinexFiles_Fri("4")
-                If Len(MSub.HelpClickFileWeb_Fri) > 0 Then
+                M_Sub.HelpClickFileWeb_Fri = MSub.DicFatZalrinexFiles_Fri("4")
+                If Len(M_Sub.HelpClickFileWeb_Fri) > 0 Then
                     Me.HelpButton = True
                 Else
                     Me.HelpButton = False
@@ -423,7 +423,7 @@ Public Class FrmWelcome
                 FormStyle_This = "00"
                 TxtOpenPass.Width = 103
                 TxtOpenPass.TextAlign = HorizontalAlignment.Center
-                If Strings.Left(MSub.HowShowExeBT2_Fri, 2) = "d:" Then
+                If Strings.Left(M_Sub.HowShowExeBT2_Fri, 2) = "d:" Then
                     TxtOpenPass.Location = New Point(65, txtPsdLoca.Y + 26)
                     CmdKey.Location = New Point(171, txtPsdLoca.Y + 27)
                     CmdOK.Location = New Point(CmdKey.Location.X + CmdOK.Width + 2, txtPsdLoca.Y + 27)
@@ -438,7 +438,7 @@ Public Class FrmWelcome
 
             End If
         Else
-            If MSub.DicLoginPsdPair_Fri.Count > 0 Then
+            If M_Sub.DicLoginPsdPair_Fri.Count > 0 Then
                 FormStyle_This = "P1"
                 CmdOK.Height = 21
             Else
@@ -452,9 +452,9 @@ Public Class FrmWelcome
                 TxtOpenPass.Width = 105
                 PicT.Size = New Size(Me.Width, Me.Height)
 
-                If Strings.Left(MSub.HowShowExeBT2_Fri, 2) = "d:" Then
+                If Strings.Left(M_Sub.HowShowExeBT2_Fri, 2) = "d:" Then
                     lblBiaoti.Visible = False
-                    If MSub.DicLoginPsdPair_Fri.Count > 0 Then
+                    If M_Sub.DicLoginPsdPair_Fri.Count > 0 Then
                         TxtOpenPass.Location = New Point(86, 72)
                         CmdKey.Location = New Point(TxtOpenPass.Location.X + TxtOpenPass.Width + 2, TxtOpenPass.Location.Y + 1)
                         ComboUser.Location = New Point(TxtOpenPass.Location.X, 44)
@@ -468,7 +468,7 @@ Public Class FrmWelcome
                 Else
                     lblBiaoti.Visible = True
                     lblBiaoti.ForeColor = Color.Black
-                    If MSub.DicLoginPsdPair_Fri.Count > 0 Then
+                    If M_Sub.DicLoginPsdPair_Fri.Count > 0 Then
                         TxtOpenPass.Location = New Point(85, 85)
                         CmdKey.Location = New Point(TxtOpenPass.Location.X + TxtOpenPass.Width + 2, TxtOpenPass.Location.Y + 1)
                         ComboUser.Location = New Point(TxtOpenPass.Location.X, 60)
@@ -518,11 +518,11 @@ Public Class FrmWelcome
 
         Dim lblPicStr As String
         Dim ThisPasswordOK_YN As Boolean = False
-        If MSub.DicLoginPsdPair_Fri IsNot Nothing AndAlso MSub.DicLoginPsdPair_Fri.Count > 0 Then
+        If M_Sub.DicLoginPsdPair_Fri IsNot Nothing AndAlso M_Sub.DicLoginPsdPair_Fri.Count > 0 Then
 
             Dim ThisInputUser As String = ""
             If TxtUser.Visible Then
-                If Not MSub.DicLoginPsdPair_Fri.ContainsKey(TxtUser.Text) Then
+                If Not M_Sub.DicLoginPsdPair_Fri.ContainsKey(TxtUser.Text) Then
                     TxtUser.Text = "(输入用户名)"
                     TxtUser.ForeColor = System.Drawing.Color.LightGray
                     TxtUser.SelectionStart = 0
@@ -538,10 +538,10 @@ Public Class FrmWelcome
 
             lblPicStr = "(输入打开密码)"
             '如果数据表中含密码，再将输入的对比，如一致，开始打开文件
-            If TxtOpenPass.Text = MSub.DicLoginPsdPair_Fri(ThisInputUser) Then
+            If TxtOpenPass.Text = M_Sub.DicLoginPsdPair_Fri(ThisInputUser) Then
                 ThisPasswordOK_YN = True
 
-                MSub.SheetsNo4ThisUser_Fri = MSub.DicLoginCanOpenShtPair_Fri(ThisInputUser).Split(",")
+                MSub.SheetsNo4ThisUser_Fri = M_Sub.DicLoginCanOpenShtPair_Fri(ThisInputUser).Split(",")
             End If
         Else
             lblPicStr = "输入打开密码"
@@ -586,7 +586,7 @@ Public Class FrmWelcome
         Dim RectBound As Rectangle
 
         '设置帮助的事件:
-        If Len(MSub.HelpClickFileWeb_Fri) > 0 Then
+        If Len(M_Sub.HelpClickFileWeb_Fri) > 0 Then
             RectBound = New Rectangle(RectLocationHelp, RectSizeABC)
             If RectBound.Contains(currentPosition) Then
                 If FormStyle_This <> "01" Then
@@ -633,7 +633,7 @@ Public Class FrmWelcome
                 PicClose.Visible = True
             End If
         Else
-            If Len(MSub.HelpClickFileWeb_Fri) > 0 Then
+            If Len(M_Sub.HelpClickFileWeb_Fri) > 0 Then
                 RectBound = New Rectangle(RectLocationHelp, RectSizeABC)
                 ' 检查区域是否包含鼠标位置
                 If RectBound.Contains(currentPosition) Then
@@ -724,17 +724,17 @@ Public Class FrmWelcome
         Dim YN_OK As Boolean = False
         '先验证密码，然后，进入改密码状态。
         Dim lblPicStr As String
-        If MSub.DicLoginPsdPair_Fri.Count = 0 Then
+        If M_Sub.DicLoginPsdPair_Fri.Count = 0 Then
             lblPicStr = "(在此输入打开密码)"
             If TxtOpenPass.Text = TxtOpenPass.Tag.ToString Then YN_OK = True
         Else
             lblPicStr = "(输入打开密码)"
-            If TxtOpenPass.Text = MSub.DicLoginPsdPair_Fri(ComboUser.SelectedItem.ToString) Then YN_OK = True
+            If TxtOpenPass.Text = M_Sub.DicLoginPsdPair_Fri(ComboUser.SelectedItem.ToString) Then YN_OK = True
         End If
         If YN_OK Then
             Me.Location = New Point(-500, -500)
             Dim f2 As FrmModifyPsd = New FrmModifyPsd
-            If MSub.DicLoginPsdPair_Fri.Count > 0 Then
+            If M_Sub.DicLoginPsdPair_Fri.Count > 0 Then
                 f2.Text = "修改密码:" & ComboUser.SelectedItem.ToString
                 f2.lblUser.Text = ComboUser.SelectedItem.ToString
             End If
@@ -784,7 +784,7 @@ Public Class FrmWelcome
             Dim currentProcessHandle As Integer = Me.Handle
             Dim operation As String = "open"
 
-            Dim returnValue As Long = MSub.ShellExecute(currentProcessHandle,
+            Dim returnValue As Long = M_Sub.ShellExecute(currentProcessHandle,
                                                         operation,
                                                         lblLink.Tag.ToString,
                                                         0,

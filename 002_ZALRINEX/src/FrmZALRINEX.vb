@@ -1,6 +1,6 @@
-Imports System.Threading
+﻿Imports System.Threading
 Imports System.Runtime.InteropServices
-Imports ZALRINEX.MSub
+Imports ZALRINEX.M_Sub
 Imports System.Security.Cryptography
 Imports System.IO
 Imports System.Text
@@ -865,7 +865,7 @@ GOHEAD:
 
 
     Private Function GetActWinBT() As String
-        Dim hWnd As New System.IntPtr(GetForegroundWindow())
+        Dim hWnd As System.IntPtr = GetForegroundWindow()
         Dim intlen As Integer = GetWindowTextLength(hWnd)
         Dim title As String = Space(intlen + 1)
         GetWindowText(hWnd, title, title.Length)
@@ -1535,7 +1535,7 @@ GOHEAD:
                         If Not IsPidLive(EXE_PID) Then
                             Exit Do
                         End If
-                        hdxza = New IntPtr(GetForegroundWindow())
+                        hdxza = GetForegroundWindow()
                         If GetActWinBT.Contains(HuaZF_This) Then
                             SendMessage(hdxza, &H10, IntPtr.Zero, IntPtr.Zero)
                         End If
@@ -1955,7 +1955,7 @@ GOHEAD:
 
         End If
 
-        Dim hdxza = New IntPtr(GetForegroundWindow())
+        Dim hdxza = GetForegroundWindow()
         If GetActWinBT.Contains(HuaZF_This) Then
             SendMessage(hdxza, &H10, IntPtr.Zero, IntPtr.Zero)
 

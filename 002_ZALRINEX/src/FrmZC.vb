@@ -8,7 +8,7 @@ Public Class FrmZC
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' The pasted code must equal the encrypted machine code exactly, so a stray space or
         ' newline from the paste fails; lblJQM.Tag must be set before this runs.
-        If TxtZCM.Text = Encrypt(lblJQM.Tag.ToString, "", True) Then
+        If TxtZCM.Text = Encrypt(lblJQM.Tag.ToString, 2, "") Then
             ZCYet_Fri = True    '已注册（防止修改源码绕过）
             MsgBox("【" & YourJQM_Fri & "】您已经成功注册。", MsgBoxStyle.Information, "恭喜")
             ExitZcFormCode_Fri = 1
