@@ -6,6 +6,7 @@ Imports System.ComponentModel
 Imports System.Windows.Forms
 
 Public Class FrmHlp
+    Private Const SW_SHOWNORMAL As Integer = 1
 
     Private Sub lblUrl_MouseLeave(sender As Object, e As EventArgs) Handles lblUrl.MouseLeave
         lblUrl.Font = New Font("黑体", 9, FontStyle.Regular)

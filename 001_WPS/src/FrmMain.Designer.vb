@@ -1,5 +1,20 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FrmMain
     Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows 窗体设计器所必需的
+    Private components As System.ComponentModel.IContainer
 
     '注意: 以下过程是 Windows 窗体设计器所必需的
     '可以使用 Windows 窗体设计器修改它。  
@@ -664,4 +679,62 @@ Partial Class FrmMain
         Me.PerformLayout()
 
     End Sub
+
+    Friend WithEvents CmdSel As System.Windows.Forms.Button
+    Friend WithEvents rtbox1 As System.Windows.Forms.TextBox
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ChkStrict As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents ComboCS As System.Windows.Forms.ComboBox
+    Friend WithEvents ChkLimit As System.Windows.Forms.CheckBox
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblJQM As System.Windows.Forms.Label
+    Friend WithEvents CmdNextStep As System.Windows.Forms.Button
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents lblUrl As System.Windows.Forms.Label
+    Friend WithEvents PicSet As System.Windows.Forms.PictureBox
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 提取Exe的图标文件ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 给用户制作注册码ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 图片转IcoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 更换Exe的图标文件ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
+    Friend WithEvents PicPC As PictureBox
+    Friend WithEvents Exe被误报或打不开怎么办ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PicLogin As PictureBox
+    Friend WithEvents lblQQ As Label
+    Friend WithEvents ChkCloud As CheckBox
+    Friend WithEvents lblMK As Label
+    Friend WithEvents CmdOpenExe As Button
+    Friend WithEvents CmdFZJ As Button
+    Friend WithEvents PicLastStep As PictureBox
+    Friend WithEvents 制作U版ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem3 As ToolStripSeparator
+    Friend WithEvents PicBuy As PictureBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents lblFunc As Label
+    Friend WithEvents ToolStripMenuItem4 As ToolStripSeparator
+    Friend WithEvents 关于WPS封装机ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ChkHideForm As CheckBox
+    Friend WithEvents GrpReadOnly As GroupBox
+    Friend WithEvents ChkNoForm As CheckBox
+    Friend WithEvents lblCloseReadOnly As Label
+    Friend WithEvents ChkWK As CheckBox
+    Friend WithEvents RDShtA As RadioButton
+    Friend WithEvents RDAllShts As RadioButton
+    Friend WithEvents lblReadOnlyTip As Label
+    Friend WithEvents TimerExit As Timer
+    Friend WithEvents ToolStripMenuItem5 As ToolStripSeparator
+    Friend WithEvents 启用Excel快捷工具ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 访问WPS官网下载最新版本ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 访问WPS封装机官网下载最新版本ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ChkWorkSheet As CheckBox
+    Friend WithEvents CmdIcoSel As Button
+    Friend WithEvents rtIcobox1 As TextBox
+    Friend WithEvents ChkICO As CheckBox
+    Friend WithEvents PicVideo As PictureBox
+    Friend WithEvents PicSQ As PictureBox
+    Friend WithEvents ToolStripMenuItem6 As ToolStripSeparator
+    Friend WithEvents 封装机对OfficeWPS的支持ToolStripMenuItem As ToolStripMenuItem
 End Class

@@ -23,7 +23,10 @@ Friend Module M_INI
         Dim beVal As New System.Text.StringBuilder(255)
         ' Reads section ExcelFZJ_JS of set.ini; the 255-character buffer includes the terminator,
         ' so longer values come back cut short.
-        GetPrivateProfileString("ExcelFZJ_JS", key, RVal, beVal, 255, System.IO.Path.Combine(ML, "set.ini"))
+        Try
+            GetPrivateProfileString("ExcelFZJ_JS", key, RVal, beVal, 255, System.IO.Path.Combine(ML, "set.ini"))
+        Catch ex As EntryPointNotFoundException   '没有 kernel32 的 INI 函数时取默认值
+        End Try
         If beVal.Length = 0 Then Return RVal Else Return beVal.ToString
     End Function
 
@@ -39,6 +42,7 @@ Friend Module M_INI
             If ML.Length = 0 Then ML = M_Sub.curEXEPath_Fri
             ' Must use the same section and file name as getSubKey.
             WritePrivateProfileString("ExcelFZJ_JS", key, value, System.IO.Path.Combine(ML, "set.ini"))
+        Catch ex As EntryPointNotFoundException   '没有 kernel32 的 INI 函数时不保存
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -462,6 +462,7 @@ Module M_Sub
         Dim diskDriveCollection As String = "SELECT * FROM Win32_DiskDrive WHERE InterfaceType='USB'"
         Dim partitionCollection As String = "ASSOCIATORS OF {{Win32_DiskDrive.DeviceID='{0}'}} WHERE AssocClass = Win32_DiskDriveToDiskPartition"
         Dim logicalDiskCollection As String = "ASSOCIATORS OF {{Win32_DiskPartition.DeviceID='{0}'}} WHERE AssocClass = Win32_LogicalDiskToPartition"
+        Try   '没有 WMI 时当作没有U盘
         Using searcher As New Management.ManagementObjectSearcher(diskDriveCollection)
             For Each diskDrive As Management.ManagementObject In searcher.Get()
                 Dim serial As String = TryCast(diskDrive("SerialNumber"), String)
@@ -485,6 +486,8 @@ Module M_Sub
                 End If
             Next
         End Using
+        Catch ex As NotImplementedException
+        End Try
 
         Return usbDeviceInfo
     End Function

@@ -1,6 +1,7 @@
 Imports Microsoft.Win32
 
 Module M_Zcb
+    Friend MelsaRoVer_Fri As String       '封装机的版本号，如 V1.31
 
     '信任宏
     Public Sub EnableTrust(ByVal V As String, officeVersion As String)
