@@ -34,10 +34,10 @@ Partial Class FrmOptional
         Me.PicImg = New System.Windows.Forms.PictureBox()
         Me.PicPlus = New System.Windows.Forms.PictureBox()
         Me.lblPicPos = New System.Windows.Forms.Label()
-        Me.lblPosPass = New System.Windows.Forms.Label()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.RDPsdPos = New System.Windows.Forms.RadioButton()
         Me.RDSecondBiao = New System.Windows.Forms.RadioButton()
+        Me.lblPosPass = New System.Windows.Forms.Label()
         Me.ChkErB4StartPic = New System.Windows.Forms.CheckBox()
         Me.ComboErBFont = New System.Windows.Forms.ComboBox()
         Me.TrackBarErB = New System.Windows.Forms.TrackBar()
@@ -234,8 +234,8 @@ Partial Class FrmOptional
         Me.GroupBox2.Controls.Add(Me.TrackBarErB)
         Me.GroupBox2.Controls.Add(Me.ComboErBFont)
         Me.GroupBox2.Controls.Add(Me.ChkErB4StartPic)
-        Me.GroupBox2.Controls.Add(Me.GroupBox5)
         Me.GroupBox2.Controls.Add(Me.lblPosPass)
+        Me.GroupBox2.Controls.Add(Me.GroupBox5)
         Me.GroupBox2.Controls.Add(Me.lblPicPos)
         Me.GroupBox2.Controls.Add(Me.PicPlus)
         Me.GroupBox2.Controls.Add(Me.PicImg)
@@ -344,23 +344,14 @@ Partial Class FrmOptional
         Me.lblPicPos.TabIndex = 8
         Me.lblPicPos.Text = "左0.00%,高0.00%"
         '
-        'lblPosPass
-        '
-        Me.lblPosPass.AutoSize = True
-        Me.lblPosPass.Location = New System.Drawing.Point(15, 470)
-        Me.lblPosPass.Name = "lblPosPass"
-        Me.lblPosPass.Size = New System.Drawing.Size(300, 18)
-        Me.lblPosPass.TabIndex = 9
-        Me.lblPosPass.Text = "单击图片指定密码框的位置"
-        '
         'GroupBox5
         '
         Me.GroupBox5.Controls.Add(Me.RDSecondBiao)
         Me.GroupBox5.Controls.Add(Me.RDPsdPos)
-        Me.GroupBox5.Location = New System.Drawing.Point(352, 446)
+        Me.GroupBox5.Location = New System.Drawing.Point(352, 468)
         Me.GroupBox5.Name = "GroupBox5"
-        Me.GroupBox5.Size = New System.Drawing.Size(236, 66)
-        Me.GroupBox5.TabIndex = 10
+        Me.GroupBox5.Size = New System.Drawing.Size(236, 62)
+        Me.GroupBox5.TabIndex = 9
         Me.GroupBox5.TabStop = False
         Me.GroupBox5.Text = "单击图片时指定"
         '
@@ -386,10 +377,19 @@ Partial Class FrmOptional
         Me.RDSecondBiao.Text = "二标"
         Me.RDSecondBiao.UseVisualStyleBackColor = True
         '
+        'lblPosPass
+        '
+        Me.lblPosPass.AutoSize = True
+        Me.lblPosPass.Location = New System.Drawing.Point(15, 486)
+        Me.lblPosPass.Name = "lblPosPass"
+        Me.lblPosPass.Size = New System.Drawing.Size(330, 18)
+        Me.lblPosPass.TabIndex = 10
+        Me.lblPosPass.Text = "单击图片指定密码框的位置"
+        '
         'ChkErB4StartPic
         '
         Me.ChkErB4StartPic.AutoSize = True
-        Me.ChkErB4StartPic.Location = New System.Drawing.Point(15, 528)
+        Me.ChkErB4StartPic.Location = New System.Drawing.Point(15, 542)
         Me.ChkErB4StartPic.Name = "ChkErB4StartPic"
         Me.ChkErB4StartPic.Size = New System.Drawing.Size(160, 22)
         Me.ChkErB4StartPic.TabIndex = 11
@@ -401,7 +401,7 @@ Partial Class FrmOptional
         '
         Me.ComboErBFont.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboErBFont.FormattingEnabled = True
-        Me.ComboErBFont.Location = New System.Drawing.Point(190, 526)
+        Me.ComboErBFont.Location = New System.Drawing.Point(190, 540)
         Me.ComboErBFont.Name = "ComboErBFont"
         Me.ComboErBFont.Size = New System.Drawing.Size(110, 26)
         Me.ComboErBFont.TabIndex = 12
@@ -409,7 +409,7 @@ Partial Class FrmOptional
         '
         'TrackBarErB
         '
-        Me.TrackBarErB.Location = New System.Drawing.Point(310, 518)
+        Me.TrackBarErB.Location = New System.Drawing.Point(310, 532)
         Me.TrackBarErB.Maximum = 30
         Me.TrackBarErB.Minimum = 6
         Me.TrackBarErB.Name = "TrackBarErB"
@@ -422,7 +422,7 @@ Partial Class FrmOptional
         'lblTrackBarErBV
         '
         Me.lblTrackBarErBV.AutoSize = True
-        Me.lblTrackBarErBV.Location = New System.Drawing.Point(548, 528)
+        Me.lblTrackBarErBV.Location = New System.Drawing.Point(548, 542)
         Me.lblTrackBarErBV.Name = "lblTrackBarErBV"
         Me.lblTrackBarErBV.Size = New System.Drawing.Size(18, 18)
         Me.lblTrackBarErBV.TabIndex = 14
