@@ -9,32 +9,36 @@ Public Class PackRoundTripTests
     Private Shared ReadOnly InfoStr As String =
         "SBM12345|Jy2V1.31.20261219.120000|16.0|0|-1|9999-12-31 11:59:59|B0|DealRegist/B\JQ0/0\|DealRegist/B\JQ0/2026-12-19 12:00:00\|*|hello||1|0|0|0|0|(wk)|(sh)|||2|0|0|N||255,255,255|b:|b:|NONE|NONE|0||0||"
 
-    Friend Shared Function Pack(book As String, exe As String) As String
+    Friend Shared Function Pack(book As String, exe As String, Optional info As String = Nothing) As String
         Dim frm As New FrmMain
         Dim fzList = CType(GetType(FrmMain).GetField("FZList_This", Flags).GetValue(frm), List(Of String))
         Dim dic = CType(GetType(FrmMain).GetField("ExtraFlesDic_This", Flags).GetValue(frm), Dictionary(Of String, String))
         fzList.Add(book)
         dic(book) = "1:" & Path.GetFileName(book)
         Dim shell = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ZALRINEX.exe")
-        Return CStr(GetType(FrmMain).GetMethod("Dabao", Flags).Invoke(frm, New Object() {shell, exe, InfoStr}))
+        Return CStr(GetType(FrmMain).GetMethod("Dabao", Flags).Invoke(frm, New Object() {shell, exe, If(info, InfoStr)}))
     End Function
 
-    <Fact>
-    Public Sub PackedWorkbookAndSettingsComeBackThroughTheShell()
+    '封装 book 后让壳程序读出它：返回 ReleaseFile 的结果
+    Friend Shared Function PackAndRelease(bytes() As Byte, Optional info As String = Nothing) As String
         Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
         Dim book = Path.Combine(dir, "book.xlsx"), exe = Path.Combine(dir, "book.exe")
-        Dim bytes(200 * 1024) As Byte
-        Call New Random(7).NextBytes(bytes)
         File.WriteAllBytes(book, bytes)
-        Assert.DoesNotContain("Err:", Pack(book, exe))
-
+        Assert.DoesNotContain("Err:", Pack(book, exe, info))
         MSub.YourExePath_Fri = exe
         ZALRINEX.M_Sub.YourJQM_Fri = "0"
         MSub.ExceltempPath_Fri = Path.Combine(dir, "tmp")
         MSub.ExcelMainFile_Fri = Path.Combine(dir, "tmp", "main.TMP")
         Using frm As New FrmZALRINEX
-            Assert.StartsWith("OK:", CStr(GetType(FrmZALRINEX).GetMethod("ReleaseFile", Flags).Invoke(frm, Nothing)))
+            Return CStr(GetType(FrmZALRINEX).GetMethod("ReleaseFile", Flags).Invoke(frm, Nothing))
         End Using
+    End Function
+
+    <Fact>
+    Public Sub PackedWorkbookAndSettingsComeBackThroughTheShell()
+        Dim bytes(200 * 1024) As Byte
+        Call New Random(7).NextBytes(bytes)
+        Assert.StartsWith("OK:", PackAndRelease(bytes))
         Assert.Equal(bytes, File.ReadAllBytes(MSub.ExcelMainFile_Fri))
         Assert.Equal("(wk)", ZALRINEX.M_Sub.PassWordWK_Fri)
         Assert.Equal("(sh)", ZALRINEX.M_Sub.PassWordSht_Fri)

@@ -1304,7 +1304,6 @@ Partial Class FrmOptional
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "FrmOptional"
-        Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "封装设置"
         Me.TabControl1.ResumeLayout(False)
