@@ -18,9 +18,36 @@ Public Class ShellJobTests
                                  End Sub)
     End Sub
 
-    Private Shared Function Info(cs As String, lastDate As String, openPsd As String) As String
-        Return "SBM12345|Jy2V1.31.20261219.120000|16.0|0|" & cs & "|" & lastDate & "|B1|DealRegist/B\JQ0/0\|DealRegist/B\JQ0/2026-12-19 12:00:00\|*|hello|" & openPsd & "|0|0|0|0|0|()|()|||2|0|0|N||255,255,255|b:|b:|NONE|NONE|0||0||"
+    Private Shared Function Info(cs As String, lastDate As String, openPsd As String, Optional logins As String = "") As String
+        Return "SBM12345|Jy2V1.31.20261219.120000|16.0|0|" & cs & "|" & lastDate & "|B1|DealRegist/B\JQ0/0\|DealRegist/B\JQ0/2026-12-19 12:00:00\|*|hello|" & openPsd & "|0|0|0|0|0|()|()|||2|0|0|N|" & logins & "|255,255,255|b:|b:|NONE|NONE|0||0||"
     End Function
+
+    <Fact>
+    Public Sub LoginRefusesAWrongPasswordAndGivesTheUserHisSheets()
+        '与 BeginFZJ 一样加密登录名、密码与工作表
+        Dim iv = WPS封装机.M_Sub.GenerateRandomBytes(16)
+        Dim logins = Convert.ToBase64String(iv) & "_"
+        For Each u In {({"zhang", "abc123", "1,2"}), ({"li", "xyz789", "2"})}
+            logins &= WPS封装机.M_Sub.EncryptString(u(0), iv) & Chr(7) & WPS封装机.M_Sub.EncryptString(u(1), iv) & Chr(7) & WPS封装机.M_Sub.EncryptString(u(2), iv) & Chr(7)
+        Next
+        Dim afterWrong As String = Nothing
+        Dim clickOK = Sub(f As FrmWelcome) GetType(FrmWelcome).GetMethod("CmdOK_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.CmdOK, EventArgs.Empty})
+        OnDialog(Of FrmWelcome)(Sub(f)
+                                    f.TxtUser.Text = "zhang"
+                                    f.TxtOpenPass.Text = "xyz789"
+                                    clickOK(f)
+                                    afterWrong = f.TxtOpenPass.Text
+                                    f.TxtOpenPass.Text = "abc123"
+                                    clickOK(f)
+                                End Sub)
+        Try
+            Assert.StartsWith("OK:", PackRoundTripTests.PackAndRelease(New Byte() {5}, Info("-1", "9999-12-31 11:59:59", "", logins)))
+            Assert.Equal("(输入打开密码)", afterWrong)
+            Assert.Equal({"1", "2"}, MSub.SheetsNo4ThisUser_Fri)
+        Finally
+            ZALRINEX.M_Sub.DicLoginPsdPair_Fri.Clear()
+        End Try
+    End Sub
 
     <Fact>
     Public Sub ExpiredExeRefusesToOpenAndSaysSo()

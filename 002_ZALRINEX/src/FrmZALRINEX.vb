@@ -438,7 +438,7 @@ Public Class FrmZALRINEX
         Dim yhg As Short = InStr(LoginPassWord_Fri, "_")
         Dim sjk = Strings.Left(LoginPassWord_Fri, yhg - 1)
         Dim tfr = Mid(LoginPassWord_Fri, yhg + 1)
-        Dim arr = tfr.Split(Chr(7))
+        Dim arr = tfr.Split(New Char() {Chr(7)}, StringSplitOptions.RemoveEmptyEntries)   '每段以 Chr(7) 结尾
         Dim pdn As Integer = 0
         Dim key As String = "WPSFZJ"
         For Each ms As String In arr
