@@ -22,26 +22,33 @@ Public Class ShellJobTests
         Return "SBM12345|Jy2V1.31.20261219.120000|16.0|0|" & cs & "|" & lastDate & "|B1|DealRegist/B\JQ0/0\|DealRegist/B\JQ0/2026-12-19 12:00:00\|*|hello|" & openPsd & "|0|0|0|0|0|()|()|||2|0|0|N|" & logins & "|255,255,255|b:|b:|NONE|NONE|0||0||"
     End Function
 
-    <Fact>
-    Public Sub LoginRefusesAWrongPasswordAndGivesTheUserHisSheets()
+    Private Shared Function Logins() As String
         '与 BeginFZJ 一样加密登录名、密码与工作表
         Dim iv = WPS封装机.M_Sub.GenerateRandomBytes(16)
-        Dim logins = Convert.ToBase64String(iv) & "_"
+        Dim str = Convert.ToBase64String(iv) & "_"
         For Each u In {({"zhang", "abc123", "1,2"}), ({"li", "xyz789", "2"})}
-            logins &= WPS封装机.M_Sub.EncryptString(u(0), iv) & Chr(7) & WPS封装机.M_Sub.EncryptString(u(1), iv) & Chr(7) & WPS封装机.M_Sub.EncryptString(u(2), iv) & Chr(7)
+            str &= WPS封装机.M_Sub.EncryptString(u(0), iv) & Chr(7) & WPS封装机.M_Sub.EncryptString(u(1), iv) & Chr(7) & WPS封装机.M_Sub.EncryptString(u(2), iv) & Chr(7)
         Next
+        Return str
+    End Function
+
+    Private Shared Sub Click(frm As Form, handler As String)
+        frm.GetType.GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Nothing, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub LoginRefusesAWrongPasswordAndGivesTheUserHisSheets()
         Dim afterWrong As String = Nothing
-        Dim clickOK = Sub(f As FrmWelcome) GetType(FrmWelcome).GetMethod("CmdOK_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.CmdOK, EventArgs.Empty})
         OnDialog(Of FrmWelcome)(Sub(f)
                                     f.TxtUser.Text = "zhang"
                                     f.TxtOpenPass.Text = "xyz789"
-                                    clickOK(f)
+                                    Click(f, "CmdOK_Click")
                                     afterWrong = f.TxtOpenPass.Text
                                     f.TxtOpenPass.Text = "abc123"
-                                    clickOK(f)
+                                    Click(f, "CmdOK_Click")
                                 End Sub)
         Try
-            Assert.StartsWith("OK:", PackRoundTripTests.PackAndRelease(New Byte() {5}, Info("-1", "9999-12-31 11:59:59", "", logins)))
+            Assert.StartsWith("OK:", PackRoundTripTests.PackAndRelease(New Byte() {5}, Info("-1", "9999-12-31 11:59:59", "", Logins())))
             Assert.Equal("(输入打开密码)", afterWrong)
             Assert.Equal({"1", "2"}, MSub.SheetsNo4ThisUser_Fri)
         Finally
@@ -75,5 +82,32 @@ Public Class ShellJobTests
                            End Sub)
         Assert.Equal("Err:User Abandon Loadding", PackRoundTripTests.PackAndRelease(New Byte() {1}, Info("0", "2020-01-01 00:00:00", "")))
         Assert.False(registered)
+    End Sub
+
+    <Fact>
+    Public Sub ChangedLoginPasswordIsWhatTheNextStartReads()
+        OnDialog(Of FrmWelcome)(Sub(f)
+                                    f.ComboUser.SelectedItem = "zhang"
+                                    f.TxtOpenPass.Text = "abc123"
+                                    OnDialog(Of FrmModifyPsd)(Sub(m)
+                                                                  m.TxtOpenPass.Text = "new1"
+                                                                  m.TxtOpenPass2.Text = "new1"
+                                                                  Click(m, "CmdOK_Click")
+                                                              End Sub)
+                                    Click(f, "CmdKey_Click")
+                                End Sub)
+        Try
+            Assert.StartsWith("OK:", PackRoundTripTests.PackAndRelease(New Byte() {5}, Info("-1", "9999-12-31 11:59:59", "", Logins()).Replace("|0||0||", "|0||1||")))
+            ZALRINEX.M_Sub.DicLoginPsdPair_Fri.Clear()
+            ZALRINEX.M_Sub.DicLoginCanOpenShtPair_Fri.Clear()
+            Using frm As New FrmZALRINEX   '下次启动时读入重建的登录串
+                frm.GetType.GetMethod("FuzhiDic", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
+            End Using
+            Assert.Equal("new1", ZALRINEX.M_Sub.DicLoginPsdPair_Fri("zhang"))
+            Assert.Equal("xyz789", ZALRINEX.M_Sub.DicLoginPsdPair_Fri("li"))
+            Assert.Equal("1,2", ZALRINEX.M_Sub.DicLoginCanOpenShtPair_Fri("zhang"))
+        Finally
+            ZALRINEX.M_Sub.DicLoginPsdPair_Fri.Clear()
+        End Try
     End Sub
 End Class

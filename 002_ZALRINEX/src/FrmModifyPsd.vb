@@ -20,9 +20,9 @@ Public Class FrmModifyPsd
         ' Keep the same prefix so the next rebuild can find it again.
         Dim YoulogString As String = RestString & "_"
         For Each strKey As String In DicLoginPsdPair_Fri.Keys
-            ' Each name and password is encrypted on its own and followed by ChrW(7), e.g. prefix
-            ' "P" with one pair gives "P_" & E(user) & ChrW(7) & E(pwd) & ChrW(7).
-            YoulogString = YoulogString & EncryptString(strKey, StringBueStr) & ChrW(7) & EncryptString(DicLoginPsdPair_Fri(strKey), StringBueStr) & ChrW(7)
+            ' Each name, password and sheet list is encrypted on its own and followed by ChrW(7), as
+            ' the packager writes it and FuzhiDic reads it: "P_" & E(user) & ChrW(7) & E(pwd) & ChrW(7) & E(sheets) & ChrW(7).
+            YoulogString = YoulogString & EncryptString(strKey, StringBueStr) & ChrW(7) & EncryptString(DicLoginPsdPair_Fri(strKey), StringBueStr) & ChrW(7) & EncryptString(DicLoginCanOpenShtPair_Fri(strKey), StringBueStr) & ChrW(7)
         Next
         LoginPassWord_Fri = YoulogString
     End Sub
