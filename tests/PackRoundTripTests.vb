@@ -20,19 +20,40 @@ Public Class PackRoundTripTests
     End Function
 
     '封装 book 后让壳程序读出它：返回 ReleaseFile 的结果
-    Friend Shared Function PackAndRelease(bytes() As Byte, Optional info As String = Nothing) As String
+    Friend Shared Function PackAndRelease(bytes() As Byte, Optional info As String = Nothing, Optional after As Action(Of FrmZALRINEX) = Nothing) As String
         Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
         Dim book = Path.Combine(dir, "book.xlsx"), exe = Path.Combine(dir, "book.exe")
         File.WriteAllBytes(book, bytes)
         Assert.DoesNotContain("Err:", Pack(book, exe, info))
+        Return Release(exe, after)
+    End Function
+
+    Friend Shared Function Release(exe As String, Optional after As Action(Of FrmZALRINEX) = Nothing) As String
         MSub.YourExePath_Fri = exe
         ZALRINEX.M_Sub.YourJQM_Fri = "0"
-        MSub.ExceltempPath_Fri = Path.Combine(dir, "tmp")
-        MSub.ExcelMainFile_Fri = Path.Combine(dir, "tmp", "main.TMP")
+        MSub.ExceltempPath_Fri = Path.Combine(Path.GetDirectoryName(exe), Guid.NewGuid.ToString("N"))
+        MSub.ExcelMainFile_Fri = Path.Combine(MSub.ExceltempPath_Fri, "main.TMP")
         Using frm As New FrmZALRINEX
-            Return CStr(GetType(FrmZALRINEX).GetMethod("ReleaseFile", Flags).Invoke(frm, Nothing))
+            Dim rlt = CStr(GetType(FrmZALRINEX).GetMethod("ReleaseFile", Flags).Invoke(frm, Nothing))
+            If after IsNot Nothing Then after(frm)
+            Return rlt
         End Using
     End Function
+
+    <Fact>
+    Public Sub ChangedWorkbookIsWrittenBackIntoANewExeThatOpensWithIt()
+        Dim newExe = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".exe")
+        Dim msg As String = Nothing
+        PackAndRelease(New Byte() {1, 2, 3}, InfoStr.Replace("|hello||1|", "|hello||0|"), Sub(frm)
+                                                        MSub.DontWrite2Exe_Fri = False   '不是只读：关闭时写回
+                                                        File.WriteAllBytes(MSub.ExcelMainFile_Fri, New Byte() {4, 5, 6, 7})   '工作簿被修改并关闭
+                                                        msg = CStr(GetType(FrmZALRINEX).GetMethod("ReDabao", Flags).Invoke(frm, New Object() {newExe, True, "test"}))
+                                                    End Sub)
+        Assert.StartsWith("OK|", msg)
+        Assert.StartsWith("OK:", Release(newExe))
+        Assert.Equal(New Byte() {4, 5, 6, 7}, File.ReadAllBytes(MSub.ExcelMainFile_Fri))
+        Assert.Equal("1", MSub.AllJQ_CS_Fri("0"))   '打开次数记在新的 exe 里
+    End Sub
 
     <Fact>
     Public Sub PackedWorkbookAndSettingsComeBackThroughTheShell()
