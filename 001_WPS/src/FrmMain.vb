@@ -1114,7 +1114,7 @@ Partial Public Class FrmMain
     End Sub
 
 
-    Private Sub lblMK_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lblMK_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rtbox1.MouseDoubleClick
         ' Opens the prepared copy in a new visible instance, using the same open password as
         ' preparation.
         If lblMK.Tag IsNot Nothing AndAlso System.IO.File.Exists(lblMK.Tag.ToString) Then
@@ -1691,7 +1691,7 @@ Partial Public Class FrmMain
         End Try
     End Sub
 
-    Private Sub 封装机对OfficeWPS的支持ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 封装机对OfficeWPS的支持ToolStripMenuItem.Click
+    Private Sub 封装机对OfficeWPS的支持ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 封装机对OfficeWPS的支持ToolStripMenuItem.Click, Exe被误报或打不开怎么办ToolStripMenuItem.Click
         Dim frmEV As New FrmEnviron
         frmEV.Icon = Me.Icon
         ' The path is resolved from the executable's folder, not the working directory.
@@ -1834,9 +1834,183 @@ Partial Public Class FrmMain
         End If
     End Sub
 
-    Private Sub rtIcobox1_DragEnter(sender As Object, e As DragEventArgs) Handles rtIcobox1.DragEnter
+    Private Sub rtIcobox1_DragEnter(sender As Object, e As DragEventArgs) Handles rtIcobox1.DragEnter, rtbox1.DragEnter
         ' Other data leaves Effect at None, so DragDrop never fires for it.
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.All
+    End Sub
+
+    Private Sub CmdSel_Click(sender As Object, e As EventArgs) Handles CmdSel.Click
+        With Me.OpenFileDialog1
+            .Title = "选择一个待封装的Wps/Excel文件(或要还原的Exe).."
+            .Filter = "Wps/Excel文件|*" & ConstSurpportExt_Fri.TrimEnd("|").Replace("|", ";*") & "|封装的Exe|*.exe"
+            .FilterIndex = 0
+            .Multiselect = False
+            .FileName = ""
+            If .ShowDialog = Windows.Forms.DialogResult.OK Then SelFile(.FileName)
+        End With
+    End Sub
+
+    Private Sub rtbox1_DragDrop(sender As Object, e As DragEventArgs) Handles rtbox1.DragDrop
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
+            Dim arr() As String = e.Data.GetData(DataFormats.FileDrop)
+            ' Only the first dropped file is used.
+            SelFile(arr(0))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 取得待封装的工作簿(ConstSurpportExt_Fri)，或要还原的Exe(CmdNextStep 为"还原"，点击后走 HuanYuanExe)，如 Load 对参数文件的处理
+    ''' </summary>
+    Private Sub SelFile(key As String)
+        Dim ext As String = GetExtension(key).ToLower()
+        If ext <> ".exe" AndAlso Not ("|" & ConstSurpportExt_Fri).Contains("|" & ext & "|") Then
+            MsgBox("选择或拖拉的文件格式必须是" & ConstSurpportExt_Fri.TrimEnd("|").Replace("|", "/") & "，或要还原的.exe！" & vbCrLf & key, vbExclamation, "温馨提示")
+            Return
+        End If
+        ClickPicLastStep()      '回到第一步，CmdNextStep 可见
+        rtbox1.Text = key
+        If ext = ".exe" Then
+            CmdNextStep.Text = "还原"
+            SelectExeFile_This = key
+        Else
+            CmdNextStep.Text = ">>预处理(&D)"
+            SelectExeFile_This = ""
+            ReadandWriteSBM()
+        End If
+    End Sub
+
+    Private Sub ChkStrict_CheckedChanged(sender As Object, e As EventArgs) Handles ChkStrict.CheckedChanged
+        M_INI.addSubKey("EasyStrict", IIf(ChkStrict.Checked, "1", "0"), "")
+    End Sub
+
+    Private Sub PicSet_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PicSet.MouseUp
+        ContextMenuStrip1.Show(MousePosition)
+    End Sub
+
+    Private Sub lblUrl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblUrl.MouseMove, lblQQ.MouseMove, lblJQM.MouseMove
+        Dim lbl As Label = sender
+        lbl.Font = New Font(lbl.Font, FontStyle.Bold)
+    End Sub
+
+    Private Sub lblUrl_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblUrl.MouseLeave, lblQQ.MouseLeave, lblJQM.MouseLeave
+        Dim lbl As Label = sender
+        lbl.Font = New Font(lbl.Font, FontStyle.Regular)
+    End Sub
+
+    Private Sub lblJQM_Click(sender As Object, e As EventArgs) Handles lblJQM.Click
+        Clipboard.SetData(DataFormats.Text, YourJQM_Fri)
+        MsgBox("机器码已被复制到剪切板，可贴在任何文本框内。", MsgBoxStyle.Information, YourJQM_Fri)
+    End Sub
+
+    Private Sub lblQQ_Click(sender As Object, e As EventArgs) Handles lblQQ.Click
+        Try
+            Dim OpenIE As Long = ShellExecute(0, "open", "tencent://message/?uin=" & lblQQ.Text.Replace("QQ:", "") & "&Site=你好我想注册WPS封装机,我的机器序列号是：" & YourJQM_Fri & "&Menu=yes", 0, 0, 1)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+        End Try
+    End Sub
+
+    Private Sub PicPC_Click(sender As Object, e As EventArgs) Handles PicPC.Click
+        '可用电脑：机器码各以"/"结尾，"*"为不限；留言：换行记为 vbBell。两者都写入封装的说明，不能含"|"
+        Dim oldPC As String = IIf(YourSpecialPC_Fri = "*", "*", YourSpecialPC_Fri.Replace("/", ",").TrimEnd(","))
+        Dim pcs As String = InputBox("指定可用电脑的机器码(多台用逗号分开，* 为不限)：", Text, oldPC).Trim
+        If pcs.Length = 0 Then Return
+        If pcs <> oldPC Then YourSpecialPC_Fri = IIf(pcs = "*", "*", String.Join("", pcs.Split({",", "，", " ", ";", "|", "/"}, StringSplitOptions.RemoveEmptyEntries).Select(Function(s) s & "/")))
+        Dim oldWds As String = GivenWords_Fri.Replace(vbBell, " ")
+        Dim wds As String = InputBox("给用户留言(打开Exe的提示中显示)：", Text, oldWds).Trim
+        If wds.Length > 0 AndAlso wds <> oldWds Then
+            GivenWords_Fri = wds.Replace("|", "｜")
+            M_INI.addSubKey("GivenWds", GivenWords_Fri, "")
+        End If
+        MsgBox("可用电脑：" & IIf(YourSpecialPC_Fri = "*", "不限", YourSpecialPC_Fri) & vbCrLf & "留言：" & GivenWords_Fri.Replace(vbBell, vbCrLf), vbInformation, "指定可用电脑、给用户留言")
+    End Sub
+
+    Private Sub PicLogin_Click(sender As Object, e As EventArgs) Handles PicLogin.Click
+        MsgBox("待封装的文件如有VBA代码：" & vbCrLf &
+               "1. 先去除文件打开密码和VBA工程密码，封装时软件会自动添加；" & vbCrLf &
+               "2. 代码中的 ThisWorkbook.Path、ActiveWorkbook.Path 会换成 ExcelFZJ_GetExePath(Exe所在的文件夹)；" & vbCrLf &
+               "3. 不要用 .SaveAs 另存为其他文件，否则封装的Exe将失控，请改用 .SaveCopyAs 或 FileCopy；" & vbCrLf &
+               "4. ThisWorkbook 的 Open、BeforeClose、BeforeSave 等事件会加入标有 'ExcelFZJ_MK2023 的代码，请勿删改；" & vbCrLf &
+               "5. 打开这样的Exe需要微软Excel或支持VBA的WPS。", vbInformation, "温馨提示")
+    End Sub
+
+    Private Sub 给用户制作注册码ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 给用户制作注册码ToolStripMenuItem.Click
+        Dim frmZ As New FrmZC
+        frmZ.Icon = Me.Icon
+        frmZ.Text = "会员用户云授权和本地注册"
+        frmZ.ShowDialog()
+    End Sub
+
+    Private Sub 图片转IcoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 图片转IcoToolStripMenuItem.Click
+        With Me.OpenFileDialog1
+            .Title = "选择一个Png图片，转成Ico图标文件(放在图片旁).."
+            .Filter = "Png图片（*.png)|*.png"
+            .FilterIndex = 0
+            .Multiselect = False
+            .FileName = ""
+            If .ShowDialog = Windows.Forms.DialogResult.OK Then
+                Try
+                    Dim icoFile As String = ChangeExtension(.FileName, ".ico")
+                    Dim ms As New MemoryStream
+                    Using img As Image = Image.FromFile(.FileName), bmp As New Bitmap(img, 256, 256)
+                        bmp.Save(ms, ImageFormat.Png)
+                    End Using
+                    'Ico文件：文件头(6字节)，一个目录项(16字节，宽高记0即256，32位色)，其后是Png数据
+                    Using bw As New BinaryWriter(File.Create(icoFile))
+                        bw.Write(New Byte() {0, 0, 1, 0, 1, 0, 0, 0, 0, 0, 1, 0, 32, 0})
+                        bw.Write(CInt(ms.Length))
+                        bw.Write(22)
+                        bw.Write(ms.ToArray())
+                    End Using
+                    MsgBox("已转换为Ico图标文件：" & vbCrLf & icoFile, vbInformation, "Png图片转Ico")
+                Catch ex As Exception
+                    MsgBox(ex.Message, vbExclamation, "Png图片转Ico")
+                End Try
+            End If
+        End With
+    End Sub
+
+    Private Sub 提取Exe的图标文件ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 提取Exe的图标文件ToolStripMenuItem.Click
+        With Me.OpenFileDialog1
+            .Title = "选择一个Exe文件，提取它的图标(放在Exe旁).."
+            .Filter = "Exe文件（*.exe)|*.exe"
+            .FilterIndex = 0
+            .Multiselect = False
+            .FileName = ""
+            If .ShowDialog = Windows.Forms.DialogResult.OK Then
+                Try
+                    Dim icoFile As String = ChangeExtension(.FileName, ".ico")
+                    Using ico As System.Drawing.Icon = System.Drawing.Icon.ExtractAssociatedIcon(.FileName), fs As FileStream = File.Create(icoFile)
+                        ico.Save(fs)
+                    End Using
+                    MsgBox("已提取Exe的图标文件：" & vbCrLf & icoFile, vbInformation, "提取Exe的图标文件")
+                Catch ex As Exception
+                    MsgBox(ex.Message, vbExclamation, "提取Exe的图标文件")
+                End Try
+            End If
+        End With
+    End Sub
+
+    Private Sub 更换Exe的图标文件ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 更换Exe的图标文件ToolStripMenuItem.Click
+        With Me.OpenFileDialog1
+            .Title = "选择一个要更换图标的Exe文件.."
+            .Filter = "Exe文件（*.exe)|*.exe"
+            .FilterIndex = 0
+            .Multiselect = False
+            .FileName = ""
+            If .ShowDialog <> Windows.Forms.DialogResult.OK Then Return
+            Dim exeWjm As String = .FileName
+            .Title = "选择一个图标文件，作为这个Exe的新图标.."
+            .Filter = "图标文件（*.ico)|*.ico"
+            .FileName = ""
+            If .ShowDialog <> Windows.Forms.DialogResult.OK Then Return
+            Dim modiRLT$ = ModifyZALRINEX_Ico(exeWjm, .FileName)
+            If modiRLT.StartsWith("OK") Then
+                MsgBox("Exe的图标已更换：" & vbCrLf & exeWjm, vbInformation, "更换Exe的图标文件")
+            Else
+                MsgBox("图标修改失败，选择的图标文件可能不是一个合格的Ico文件。" & vbCrLf & modiRLT, vbExclamation, "更换Exe的图标文件")
+            End If
+        End With
     End Sub
 
     Private Sub VisiGrpA(TF As Boolean)
