@@ -5,7 +5,7 @@ Imports ZALRINEX
 
 Public Class ShellJobTests
     '模态窗口出现时对它做 act(在它自己的消息循环里)
-    Private Shared Sub OnDialog(Of T As Form)(act As Action(Of T), Optional pick As Func(Of T, Boolean) = Nothing)
+    Friend Shared Sub OnDialog(Of T As Form)(act As Action(Of T), Optional pick As Func(Of T, Boolean) = Nothing)
         Threading.Tasks.Task.Run(Sub()
                                      For i As Integer = 1 To 300
                                          Threading.Thread.Sleep(100)
