@@ -70,6 +70,12 @@ Public Class ShellJobTests
     End Sub
 
     <Fact>
+    Public Sub ExeLimitedToOtherComputersRefusesThisOne()
+        Assert.Equal("Err:Not in PC list", PackRoundTripTests.PackAndRelease(New Byte() {1}, Info("-1", "9999-12-31 11:59:59", "").Replace("|*|hello|", "|12345/|hello|")))
+        Assert.StartsWith("OK:", PackRoundTripTests.PackAndRelease(New Byte() {1}, Info("-1", "9999-12-31 11:59:59", "").Replace("|*|hello|", "|12345/0/|hello|")))
+    End Sub
+
+    <Fact>
     Public Sub WrongRegistrationCodeIsRefused()
         Dim registered As Boolean = True
         OnDialog(Of FrmZC)(Sub(f)
