@@ -25,7 +25,8 @@ Friend Module M_INI
         ' so longer values come back cut short.
         Try
             GetPrivateProfileString("ExcelFZJ_JS", key, RVal, beVal, 255, System.IO.Path.Combine(ML, "set.ini"))
-        Catch ex As EntryPointNotFoundException   '没有 kernel32 的 INI 函数时取默认值
+        Catch ex As EntryPointNotFoundException   '没有 kernel32 的 INI 函数时读 stubs 的替身
+            PrivateProfile.GetPrivateProfileString("ExcelFZJ_JS", key, RVal, beVal, 255, System.IO.Path.Combine(ML, "set.ini"))
         End Try
         If beVal.Length = 0 Then Return RVal Else Return beVal.ToString
     End Function
@@ -42,7 +43,8 @@ Friend Module M_INI
             If ML.Length = 0 Then ML = M_Sub.curEXEPath_Fri
             ' Must use the same section and file name as getSubKey.
             WritePrivateProfileString("ExcelFZJ_JS", key, value, System.IO.Path.Combine(ML, "set.ini"))
-        Catch ex As EntryPointNotFoundException   '没有 kernel32 的 INI 函数时不保存
+        Catch ex As EntryPointNotFoundException   '没有 kernel32 的 INI 函数时由 stubs 的替身保存
+            PrivateProfile.WritePrivateProfileString("ExcelFZJ_JS", key, value, System.IO.Path.Combine(ML, "set.ini"))
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
