@@ -52,4 +52,21 @@ Public Class PackagerJobTests
         Assert.True(ZALRINEX.MSub.NoBeepWhenExitExe_Fri)
         Assert.Equal("0", ZALRINEX.MSub.ExitQuery_Fri)   '退出时询问(经 set.ini 传到封装说明)
     End Sub
+
+    <Fact>
+    Public Sub CloudAuthorisationNeedsItsFieldsAndEndsAsATimeoutWhenTheHostCannotBeReached()
+        M_Sub.YourJQM_Fri = "0"   '本机的机器码(FrmMain 启动时读出)
+        Using frm As New FrmZC
+            frm.Show()
+            Dim note = frm.lblSQ.Text
+            ShellJobTests.OnDialog(Of Form)(Sub(m) m.Close(), Function(m) m.GetType.Name.Contains("MessageBox"))   '“授权依据是识别码+机器码，不能为空白”
+            frm.CmdSQ.PerformClick()
+            Assert.Equal(note, frm.lblSQ.Text)
+            frm.TxtSBM.Text = "ABC123"
+            frm.TxtJQM.Text = "0"
+            frm.TxtJYM.Text = frm.LbLHuman.Text
+            frm.CmdSQ.PerformClick()
+            Assert.StartsWith("超时了", frm.lblSQ.Text)
+        End Using
+    End Sub
 End Class
