@@ -9,7 +9,7 @@ Public Class FrmBuy
     ''' stretches it over the whole box.
     ''' </summary>
     Private Sub PicBuy_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PicBuy.Paint
-        Dim buypath As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "pics\buy.png")
+        Dim buypath As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "pics", "buy.png")   'Image.Save 不经 MONO_IOMAP
         If File.Exists(buypath) Then File.Delete(buypath)
         My.Resources.buy.Save(buypath, ImageFormat.Png)
         Dim buyImage As Image = Nothing

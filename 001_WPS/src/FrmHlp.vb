@@ -180,7 +180,7 @@ Public Class FrmHlp
     Private Sub FrmHlp_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' The background is reloaded from disk on every repaint and drawn 5 pixels narrower and 30
         ' shorter than the form's outer size.
-        Dim img As Image = Image.FromFile(curEXEPath_Fri & "\pics\face_hlp.jpg")
+        Dim img As Image = Image.FromFile(Path.Combine(curEXEPath_Fri, "pics", "face_hlp.jpg"))   'Image.FromFile 不经 MONO_IOMAP，路径不写 \
         If img IsNot Nothing Then
             e.Graphics.Clear(Color.Transparent)
             e.Graphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
