@@ -116,4 +116,10 @@ Public Class ShellJobTests
             ZALRINEX.M_Sub.DicLoginPsdPair_Fri.Clear()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ASecondStartInTheSameFolderIsRefused()
+        Assert.True(SingleInstanceInSameDirectory.EnsureSingleInstanceInSameDirectory())
+        Assert.False(SingleInstanceInSameDirectory.EnsureSingleInstanceInSameDirectory())   'Load 关闭这一个
+    End Sub
 End Class
