@@ -1,4 +1,4 @@
-﻿Imports System.Threading
+Imports System.Threading
 Imports System.Runtime.InteropServices
 Imports ZALRINEX.M_Sub
 Imports System.Security.Cryptography
